@@ -110,76 +110,7 @@ Public Class FadeScreen
                     ' overlay hidden. Showing it again lets a new rectangle be drawn, since
                     ' ActivarDesenho is already False.
                     If Bmp Is Nothing Then Me.Show() : Me.BringToFront() : Exit Sub
-                    If Form1.CheckBox1.Checked Then Bmp = Engine.DesenharBorder(Bmp)
-                    '
-                    ' Conforme a escolha, guarda a 
-                    ' imagem em jpg ou bmp.
-                    '
-                    If Form1.RadioButton1.Checked Then
-                        '
-                        ' Guarda JPG
-                        '
-                        Dim NewFile As String = Form1.TextBox2.Text
-                        ' With Substituir the same name is reused, so each capture overwrites the
-                        ' previous file.
-                        If My.Settings.Substituir Then
-                            '
-                            ' Guarda JPG e Substitui
-                            '
-                            NewFile = NewFile & "\" & Form1.TextBox1.Text & ".jpg"
-                            Engine.ConvertImage(Bmp, NewFile)
-                            If My.Settings.Upload Then
-                                ' The remote file takes the bare file name, without the local
-                                ' folder.
-                                Engine.UploadFicheiroParaFtp(Form1.TextBox5.Text, Form1.TextBox6.Text, Form1.TextBox7.Text, NewFile, Form1.TextBox1.Text & ".jpg", My.Settings.EliminarOriginal)
-                            End If
-                        Else
-                            '
-                            ' Guarda JPG e Não Substitui
-                            '
-                            Dim Contador As Integer = My.Settings.Counter + 1
-                            ' Counter is incremented and saved after each capture, so numbering
-                            ' continues across runs. With Counter at 7 this file ends in "_8.jpg"
-                            ' and 8 is stored.
-                            NewFile = NewFile & "\" & Form1.TextBox1.Text & "_" & Contador & ".jpg"
-                            Engine.ConvertImage(Bmp, NewFile)
-                            My.Settings.Counter = Contador
-                            My.Settings.Save()
-                            My.Settings.Reload()
-                            If My.Settings.Upload Then
-                                Engine.UploadFicheiroParaFtp(Form1.TextBox5.Text, Form1.TextBox6.Text, Form1.TextBox7.Text, NewFile, Form1.TextBox1.Text & "_" & Contador & ".jpg", My.Settings.EliminarOriginal)
-                            End If
-                        End If
-
-                    ElseIf Form1.RadioButton2.Checked Then
-                        '
-                        ' Guarda em BMP
-                        '
-                        Dim NewFile As String = Form1.TextBox2.Text
-                        If My.Settings.Substituir Then
-                            '
-                            ' Guarda BMP e Substitui
-                            '
-                            NewFile = NewFile & "\" & Form1.TextBox1.Text & ".bmp"
-                            Bmp.Save(NewFile)
-                            If My.Settings.Upload Then
-                                Engine.UploadFicheiroParaFtp(Form1.TextBox5.Text, Form1.TextBox6.Text, Form1.TextBox7.Text, NewFile, Form1.TextBox1.Text & ".bmp", My.Settings.EliminarOriginal)
-                            End If
-                        Else
-                            '
-                            ' Guarda BMP sem Substituir
-                            '
-                            Dim Contador As Integer = My.Settings.Counter + 1
-                            NewFile = NewFile & "\" & Form1.TextBox1.Text & "_" & Contador & ".bmp"
-                            Bmp.Save(NewFile)
-                            My.Settings.Counter = Contador
-                            My.Settings.Save()
-                            My.Settings.Reload()
-                            If My.Settings.Upload Then
-                                Engine.UploadFicheiroParaFtp(Form1.TextBox5.Text, Form1.TextBox6.Text, Form1.TextBox7.Text, NewFile, Form1.TextBox1.Text & "_" & Contador & ".bmp", My.Settings.EliminarOriginal)
-                            End If
-                        End If
-                    End If
+                    GuardarCaptura(Bmp)
 
                     ' The overlay stays open after a capture, so the corners are reset for the
                     ' next region, and Invalidate clears the drawn rectangle.
@@ -227,6 +158,83 @@ Public Class FadeScreen
             End If
         End If
 
+    End Sub
+
+    ''' <summary>
+    ''' Borders, saves and uploads a capture as Form1's options say. The overlay calls it for each
+    ''' drawn rectangle, and Form1 for the stored region.
+    ''' </summary>
+    Public Shared Sub GuardarCaptura(ByVal Bmp As Bitmap)
+        If Form1.CheckBox1.Checked Then Bmp = Engine.DesenharBorder(Bmp)
+        '
+        ' Conforme a escolha, guarda a 
+        ' imagem em jpg ou bmp.
+        '
+        If Form1.RadioButton1.Checked Then
+            '
+            ' Guarda JPG
+            '
+            Dim NewFile As String = Form1.TextBox2.Text
+            ' With Substituir the same name is reused, so each capture overwrites the
+            ' previous file.
+            If My.Settings.Substituir Then
+                '
+                ' Guarda JPG e Substitui
+                '
+                NewFile = NewFile & IO.Path.DirectorySeparatorChar & Form1.TextBox1.Text & ".jpg"
+                Engine.ConvertImage(Bmp, NewFile)
+                If My.Settings.Upload Then
+                    ' The remote file takes the bare file name, without the local
+                    ' folder.
+                    Engine.UploadFicheiroParaFtp(Form1.TextBox5.Text, Form1.TextBox6.Text, Form1.TextBox7.Text, NewFile, Form1.TextBox1.Text & ".jpg", My.Settings.EliminarOriginal)
+                End If
+            Else
+                '
+                ' Guarda JPG e Não Substitui
+                '
+                Dim Contador As Integer = My.Settings.Counter + 1
+                ' Counter is incremented and saved after each capture, so numbering
+                ' continues across runs. With Counter at 7 this file ends in "_8.jpg"
+                ' and 8 is stored.
+                NewFile = NewFile & IO.Path.DirectorySeparatorChar & Form1.TextBox1.Text & "_" & Contador & ".jpg"
+                Engine.ConvertImage(Bmp, NewFile)
+                My.Settings.Counter = Contador
+                My.Settings.Save()
+                My.Settings.Reload()
+                If My.Settings.Upload Then
+                    Engine.UploadFicheiroParaFtp(Form1.TextBox5.Text, Form1.TextBox6.Text, Form1.TextBox7.Text, NewFile, Form1.TextBox1.Text & "_" & Contador & ".jpg", My.Settings.EliminarOriginal)
+                End If
+            End If
+
+        ElseIf Form1.RadioButton2.Checked Then
+            '
+            ' Guarda em BMP
+            '
+            Dim NewFile As String = Form1.TextBox2.Text
+            If My.Settings.Substituir Then
+                '
+                ' Guarda BMP e Substitui
+                '
+                NewFile = NewFile & IO.Path.DirectorySeparatorChar & Form1.TextBox1.Text & ".bmp"
+                Bmp.Save(NewFile)
+                If My.Settings.Upload Then
+                    Engine.UploadFicheiroParaFtp(Form1.TextBox5.Text, Form1.TextBox6.Text, Form1.TextBox7.Text, NewFile, Form1.TextBox1.Text & ".bmp", My.Settings.EliminarOriginal)
+                End If
+            Else
+                '
+                ' Guarda BMP sem Substituir
+                '
+                Dim Contador As Integer = My.Settings.Counter + 1
+                NewFile = NewFile & IO.Path.DirectorySeparatorChar & Form1.TextBox1.Text & "_" & Contador & ".bmp"
+                Bmp.Save(NewFile)
+                My.Settings.Counter = Contador
+                My.Settings.Save()
+                My.Settings.Reload()
+                If My.Settings.Upload Then
+                    Engine.UploadFicheiroParaFtp(Form1.TextBox5.Text, Form1.TextBox6.Text, Form1.TextBox7.Text, NewFile, Form1.TextBox1.Text & "_" & Contador & ".bmp", My.Settings.EliminarOriginal)
+                End If
+            End If
+        End If
     End Sub
 
 
