@@ -216,7 +216,7 @@ Public Class FadeScreen
                 ' Guarda BMP e Substitui
                 '
                 NewFile = NewFile & IO.Path.DirectorySeparatorChar & Form1.TextBox1.Text & ".bmp"
-                Bmp.Save(NewFile)
+                Bmp.Save(NewFile, Imaging.ImageFormat.Bmp)
                 If My.Settings.Upload Then
                     Engine.UploadFicheiroParaFtp(Form1.TextBox5.Text, Form1.TextBox6.Text, Form1.TextBox7.Text, NewFile, Form1.TextBox1.Text & ".bmp", My.Settings.EliminarOriginal)
                 End If
@@ -226,7 +226,7 @@ Public Class FadeScreen
                 '
                 Dim Contador As Integer = My.Settings.Counter + 1
                 NewFile = NewFile & IO.Path.DirectorySeparatorChar & Form1.TextBox1.Text & "_" & Contador & ".bmp"
-                Bmp.Save(NewFile)
+                Bmp.Save(NewFile, Imaging.ImageFormat.Bmp)
                 My.Settings.Counter = Contador
                 My.Settings.Save()
                 My.Settings.Reload()
