@@ -3,6 +3,7 @@ using System.Drawing;
 using System.Drawing.Imaging;
 using System.Windows.Forms;
 using Microsoft.VisualBasic.CompilerServices;
+using CaptureIt;
 
 namespace Clipboard_Remover
 {
@@ -636,13 +637,13 @@ namespace Clipboard_Remover
                     // present the next name is "<name>_3.jpg". Any other file in the folder raises
                     // the count, and a deleted file can make the next name equal an existing one,
                     // which is then overwritten.
-                    string fileName = Label2.Text + "\\" + TextBox1.Text + "_" + Conversions.ToString(My.MyProject.Computer.FileSystem.GetFiles(Label2.Text).Count) + ".jpg";
+                    string fileName = Label2.Text + System.IO.Path.DirectorySeparatorChar + TextBox1.Text + "_" + Conversions.ToString(My.MyProject.Computer.FileSystem.GetFiles(Label2.Text).Count) + ".jpg";
                     Engine.ConvertImage(bt, fileName);
                 }
                 else if (RadioButton2.Checked)
                 {
-                    string fileName2 = Label2.Text + "\\" + TextBox1.Text + "_" + Conversions.ToString(My.MyProject.Computer.FileSystem.GetFiles(Label2.Text).Count) + ".bmp";
-                    bt.Save(fileName2);
+                    string fileName2 = Label2.Text + System.IO.Path.DirectorySeparatorChar + TextBox1.Text + "_" + Conversions.ToString(My.MyProject.Computer.FileSystem.GetFiles(Label2.Text).Count) + ".bmp";
+                    bt.Save(fileName2, ImageFormat.Bmp);
                 }
 
                 // Clearing comes last so a picture is taken only once; without it every tick would
