@@ -315,6 +315,7 @@ Module Engine
         newGraphic.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
         ' The source rectangle is the whole image, so this stretches rather than crops.
         newGraphic.DrawImage(SourceImage, newCoor, New Rectangle(0, 0, SourceImage.Width, SourceImage.Height), GraphicsUnit.Pixel)
+        newGraphic.Dispose()
 
         Return newImage
 
@@ -348,6 +349,7 @@ Module Engine
         ' CopyFromScreen takes screen coordinates, while the overlay passes client coordinates.
         ' The two match while the borderless overlay is maximized on the primary screen.
         Gr.CopyFromScreen(New Point(AreaInfo.X, AreaInfo.Y), New Point(0, 0), Size1)
+        Gr.Dispose()
         If Fr IsNot Nothing Then Fr.Show()
         Return Bmp
 
@@ -387,6 +389,7 @@ Module Engine
         ' Width − 1 and Height − 1 are used because a one-pixel pen covers width + 1 pixels. On a
         ' 100-pixel-wide image the frame then spans x 0 to 99, ending on the last column.
         DesenhoBorder.DrawRectangle(Pens.Black, 0, 0, Bmp.Width - 1, Bmp.Height - 1)
+        DesenhoBorder.Dispose()
         Return (Bmp)
     End Function
 
@@ -406,10 +409,10 @@ Module Engine
         Dim FileData() As Byte = File.ReadAllBytes(FileToUpload)
 
         Try
-            Dim FtpStream As System.IO.Stream = ftpReq.GetRequestStream()
-            FtpStream.Write(FileData, 0, FileData.Length)
-            FtpStream.Close()
-            FtpStream.Dispose()
+            Using FtpStream As System.IO.Stream = ftpReq.GetRequestStream()
+                FtpStream.Write(FileData, 0, FileData.Length)
+                FtpStream.Close()
+            End Using
 
             ' The local file is deleted only after the whole upload was written. A failed delete
             ' is ignored, and a failed upload always keeps the file.

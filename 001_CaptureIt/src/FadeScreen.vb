@@ -111,6 +111,7 @@ Public Class FadeScreen
                     ' ActivarDesenho is already False.
                     If Bmp Is Nothing Then Me.Show() : Me.BringToFront() : Exit Sub
                     GuardarCaptura(Bmp)
+                    Bmp.Dispose()
 
                     ' The overlay stays open after a capture, so the corners are reset for the
                     ' next region, and Invalidate clears the drawn rectangle.
@@ -264,6 +265,7 @@ Public Class FadeScreen
             Me.Refresh()
 
             desenho1.DrawRectangle(Pens.Black, XInicial, YInicial, XFinal - XInicial, YFinal - YInicial)
+            desenho1.Dispose()
 
         End If
 

@@ -94,8 +94,9 @@ Public Class Form1
             ' Captura a área gravada.
             '
             If Engine.AreaIndicada.Width <= 0 Or Engine.AreaIndicada.Height <= 0 Then MsgBox(DLinguagem.MsgBoxArea_1) : Exit Sub
-            Dim Bmp As Bitmap = Engine.ObterImagem(Screen.PrimaryScreen.Bounds, Me)
-            FadeScreen.GuardarCaptura(Engine.ObterImagemAlterada(Bmp))
+            Using Bmp As Bitmap = Engine.ObterImagem(Screen.PrimaryScreen.Bounds, Me), Area As Image = Engine.ObterImagemAlterada(Bmp)
+                FadeScreen.GuardarCaptura(Area)
+            End Using
         End If
 
     End Sub

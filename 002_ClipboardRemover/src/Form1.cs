@@ -613,7 +613,9 @@ namespace Clipboard_Remover
             {
                 // The clipboard image is copied into a new Bitmap so the saved or resized picture
                 // no longer depends on the clipboard object.
-                Bitmap bt = new Bitmap(Clipo.Clipboard.GetImage());
+                Image clipImage = Clipo.Clipboard.GetImage();
+                Bitmap bt = new Bitmap(clipImage);
+                clipImage.Dispose();
                 int newHeight = -1;
                 int newWidth = -1;
                 // An empty box leaves -1, meaning "keep the original size". The TextChanged
@@ -628,24 +630,32 @@ namespace Clipboard_Remover
                 // in, the image is saved at its copied size.
                 if (newHeight > -1 & newWidth > -1)
                 {
-                    bt = Engine.GetImageResized(newWidth, newHeight, bt);
+                    using (Bitmap copied = bt)
+                        bt = Engine.GetImageResized(newWidth, newHeight, copied);
                 }
 
                 if (RadioButton1.Checked)
                 {
-                    // The number is the count of files already in the folder, so with 3 files
-                    // present the next name is "<name>_3.jpg". Any other file in the folder raises
-                    // the count, and a deleted file can make the next name equal an existing one,
-                    // which is then overwritten.
-                    string fileName = Label2.Text + System.IO.Path.DirectorySeparatorChar + TextBox1.Text + "_" + Conversions.ToString(My.MyProject.Computer.FileSystem.GetFiles(Label2.Text).Count) + ".jpg";
+                    // The number starts at the count of files already in the folder, so with 3
+                    // files present the next name is "<name>_3.jpg". Any other file in the folder
+                    // raises the count, and where a deleted file left that name taken, the number
+                    // goes up until the name is free, so no saved picture is overwritten.
+                    int number = My.MyProject.Computer.FileSystem.GetFiles(Label2.Text).Count;
+                    while (System.IO.File.Exists(Label2.Text + System.IO.Path.DirectorySeparatorChar + TextBox1.Text + "_" + Conversions.ToString(number) + ".jpg"))
+                        number++;
+                    string fileName = Label2.Text + System.IO.Path.DirectorySeparatorChar + TextBox1.Text + "_" + Conversions.ToString(number) + ".jpg";
                     Engine.ConvertImage(bt, fileName);
                 }
                 else if (RadioButton2.Checked)
                 {
-                    string fileName2 = Label2.Text + System.IO.Path.DirectorySeparatorChar + TextBox1.Text + "_" + Conversions.ToString(My.MyProject.Computer.FileSystem.GetFiles(Label2.Text).Count) + ".bmp";
+                    int number = My.MyProject.Computer.FileSystem.GetFiles(Label2.Text).Count;
+                    while (System.IO.File.Exists(Label2.Text + System.IO.Path.DirectorySeparatorChar + TextBox1.Text + "_" + Conversions.ToString(number) + ".bmp"))
+                        number++;
+                    string fileName2 = Label2.Text + System.IO.Path.DirectorySeparatorChar + TextBox1.Text + "_" + Conversions.ToString(number) + ".bmp";
                     bt.Save(fileName2, ImageFormat.Bmp);
                 }
 
+                bt.Dispose();
                 // Clearing comes last so a picture is taken only once; without it every tick would
                 // save the same clipboard image again under a new number.
                 Clipo.Clipboard.Clear();

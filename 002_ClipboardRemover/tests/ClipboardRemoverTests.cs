@@ -65,24 +65,26 @@ public class ClipboardRemoverTests : IDisposable
         using (Process copy = Process.Start("xclip", "-selection clipboard -t image/png -i " + picture))
             copy.WaitForExit();
         File.Delete(picture);
-        int before = Directory.GetFiles(folder).Length;
+        string[] before = Directory.GetFiles(folder);
         window.Button2.PerformClick();
         var waited = Stopwatch.StartNew();
-        while (Directory.GetFiles(folder).Length == before && waited.ElapsedMilliseconds < 10000)
+        while (Directory.GetFiles(folder).Length == before.Length && waited.ElapsedMilliseconds < 10000)
             System.Windows.Forms.Application.DoEvents();
         window.Button2.PerformClick();
         Assert.DoesNotContain("image/png", Targets());
-        return Directory.GetFiles(folder).Except(new[] { Path.Combine(folder, "other.txt") }).Single();
+        return Directory.GetFiles(folder).Except(before).Single();
     }
 
     [Fact]
-    public void ImageIsSavedAsJpgNumberedByTheFilesInTheFolderAndTheClipboardEmptied()
+    public void ImageIsSavedAsJpgNumberedByTheFilesInTheFolderOverwritingNoneAndTheClipboardEmptied()
     {
-        File.WriteAllText(Path.Combine(folder, "other.txt"), "");
+        // As if pic_0.jpg was deleted after pic_1.jpg was saved: one file, and its number taken.
+        File.WriteAllText(Path.Combine(folder, "pic_1.jpg"), "kept");
         window.RadioButton1.Checked = true;
         window.TextBox3.Text = "10";
         string saved = CopyAndCollect(60, 40);
-        Assert.Equal("pic_1.jpg", Path.GetFileName(saved));
+        Assert.Equal("pic_2.jpg", Path.GetFileName(saved));
+        Assert.Equal("kept", File.ReadAllText(Path.Combine(folder, "pic_1.jpg")));
         using (var image = new Bitmap(saved))
         {
             Assert.Equal(ImageFormat.Jpeg, image.RawFormat);
