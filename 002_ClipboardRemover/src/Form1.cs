@@ -641,17 +641,19 @@ namespace Clipboard_Remover
                     // raises the count, and where a deleted file left that name taken, the number
                     // goes up until the name is free, so no saved picture is overwritten.
                     int number = My.MyProject.Computer.FileSystem.GetFiles(Label2.Text).Count;
-                    while (System.IO.File.Exists(Label2.Text + System.IO.Path.DirectorySeparatorChar + TextBox1.Text + "_" + Conversions.ToString(number) + ".jpg"))
-                        number++;
-                    string fileName = Label2.Text + System.IO.Path.DirectorySeparatorChar + TextBox1.Text + "_" + Conversions.ToString(number) + ".jpg";
+                    string fileName;
+                    do
+                        fileName = Label2.Text + System.IO.Path.DirectorySeparatorChar + TextBox1.Text + "_" + Conversions.ToString(number++) + ".jpg";
+                    while (System.IO.File.Exists(fileName));
                     Engine.ConvertImage(bt, fileName);
                 }
                 else if (RadioButton2.Checked)
                 {
                     int number = My.MyProject.Computer.FileSystem.GetFiles(Label2.Text).Count;
-                    while (System.IO.File.Exists(Label2.Text + System.IO.Path.DirectorySeparatorChar + TextBox1.Text + "_" + Conversions.ToString(number) + ".bmp"))
-                        number++;
-                    string fileName2 = Label2.Text + System.IO.Path.DirectorySeparatorChar + TextBox1.Text + "_" + Conversions.ToString(number) + ".bmp";
+                    string fileName2;
+                    do
+                        fileName2 = Label2.Text + System.IO.Path.DirectorySeparatorChar + TextBox1.Text + "_" + Conversions.ToString(number++) + ".bmp";
+                    while (System.IO.File.Exists(fileName2));
                     bt.Save(fileName2, ImageFormat.Bmp);
                 }
 
