@@ -128,10 +128,7 @@ Module Engine
         ' elements.
         For Each Child In XmlDoc.Elements
 
-
-            Dim y As String = Child.Name.ToString
-
-            Select Case y
+            Select Case Child.Name.ToString
                 Case "InRacioCalculado"
                     DLinguagem.InRacioCalculado = Child.Value
                 Case "InRacioNormal"
@@ -255,15 +252,15 @@ Module Engine
 
         Try
 
-            Dim JGpEncoder As Imaging.Encoder = System.Drawing.Imaging.Encoder.Quality
+            Dim QualityEncoder As Imaging.Encoder = System.Drawing.Imaging.Encoder.Quality
             Dim myEncoderParameters As New Imaging.EncoderParameters(1)
             ' Quality runs from 0 to 100 and is read only by the JPEG encoder.
-            Dim myEncoderParameter As New Imaging.EncoderParameter(JGpEncoder, 90L)
-            Dim jgpEncoders As System.Drawing.Imaging.ImageCodecInfo() = System.Drawing.Imaging.ImageCodecInfo.GetImageEncoders()
+            Dim myEncoderParameter As New Imaging.EncoderParameter(QualityEncoder, 90L)
+            Dim ImageEncoders As System.Drawing.Imaging.ImageCodecInfo() = System.Drawing.Imaging.ImageCodecInfo.GetImageEncoders()
             myEncoderParameters.Param(0) = myEncoderParameter
             ' Index 1 is taken as the JPEG codec. This depends on the order in which GDI+ lists
             ' its built-in encoders, not on a MIME type lookup.
-            SourceImage.Save(SavePath, jgpEncoders(1), myEncoderParameters)
+            SourceImage.Save(SavePath, ImageEncoders(1), myEncoderParameters)
         Catch ex As Exception
             Return 1
         End Try
@@ -345,10 +342,9 @@ Module Engine
         If AreaInfo.Width = 0 Or AreaInfo.Height = 0 Then MsgBox("Area inválida") : Return Nothing
         Dim Bmp As New Bitmap(AreaInfo.Width, AreaInfo.Height)
         Dim Gr As Graphics = Graphics.FromImage(Bmp)
-        Dim Size1 As Size = New Size(AreaInfo.Width, AreaInfo.Height)
         ' CopyFromScreen takes screen coordinates, while the overlay passes client coordinates.
         ' The two match while the borderless overlay is maximized on the primary screen.
-        Gr.CopyFromScreen(New Point(AreaInfo.X, AreaInfo.Y), New Point(0, 0), Size1)
+        Gr.CopyFromScreen(New Point(AreaInfo.X, AreaInfo.Y), New Point(0, 0), AreaInfo.Size)
         Gr.Dispose()
         If Fr IsNot Nothing Then Fr.Show()
         Return Bmp
@@ -368,11 +364,11 @@ Module Engine
         '
 
         Dim Bitmap1 As Bitmap
-        Dim NovoBmp As Graphics
+        Dim Gr As Graphics
         Bitmap1 = New Bitmap(AreaIndicada.Width, AreaIndicada.Height, Drawing.Imaging.PixelFormat.Format24bppRgb)
-        NovoBmp = Graphics.FromImage(Bitmap1)
-        NovoBmp.DrawImage(Bmp, New Rectangle(0, 0, Bitmap1.Width, Bitmap1.Height), AreaIndicada, GraphicsUnit.Pixel)
-        NovoBmp.Dispose()
+        Gr = Graphics.FromImage(Bitmap1)
+        Gr.DrawImage(Bmp, New Rectangle(0, 0, Bitmap1.Width, Bitmap1.Height), AreaIndicada, GraphicsUnit.Pixel)
+        Gr.Dispose()
         Return (Bitmap1)
     End Function
 

@@ -52,7 +52,7 @@ Public Class FadeScreen
     ''' The first click, with any button, starts the rectangle. On the second click, left finishes
     ''' it, right cancels it, and other buttons are ignored, so drawing stays on.
     ''' </summary>
-    Private Sub Form1_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseClick
+    Private Sub FadeScreen_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseClick
 
         '
         ' Faz o desenho do rectangulo.
@@ -239,7 +239,7 @@ Public Class FadeScreen
     End Sub
 
 
-    Private Sub Form1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
+    Private Sub FadeScreen_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
         '
         ' Calcula as coordenadas do rectangulo a desenhar.
         '
