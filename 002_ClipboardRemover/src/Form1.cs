@@ -245,15 +245,14 @@ namespace Clipboard_Remover
             {
                 // Detaching from the old control before attaching to the new one keeps each
                 // handler wired to exactly one control, so it never runs twice for a single event.
-                EventHandler tempAssign = Button1_Click;
                 if (_Button1 != null)
                 {
-                    _Button1.Click -= tempAssign;
+                    _Button1.Click -= Button1_Click;
                 }
                 _Button1 = value;
                 if (_Button1 != null)
                 {
-                    _Button1.Click += tempAssign;
+                    _Button1.Click += Button1_Click;
                 }
             }
         }
@@ -311,15 +310,14 @@ namespace Clipboard_Remover
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
             set
             {
-                EventHandler tempAssign = TextBox1_TextChanged;
                 if (_TextBox1 != null)
                 {
-                    _TextBox1.TextChanged -= tempAssign;
+                    _TextBox1.TextChanged -= TextBox1_TextChanged;
                 }
                 _TextBox1 = value;
                 if (_TextBox1 != null)
                 {
-                    _TextBox1.TextChanged += tempAssign;
+                    _TextBox1.TextChanged += TextBox1_TextChanged;
                 }
             }
         }
@@ -350,15 +348,14 @@ namespace Clipboard_Remover
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
             set
             {
-                EventHandler tempAssign = TextBox4_TextChanged;
                 if (_TextBox4 != null)
                 {
-                    _TextBox4.TextChanged -= tempAssign;
+                    _TextBox4.TextChanged -= TextBox4_TextChanged;
                 }
                 _TextBox4 = value;
                 if (_TextBox4 != null)
                 {
-                    _TextBox4.TextChanged += tempAssign;
+                    _TextBox4.TextChanged += TextBox4_TextChanged;
                 }
             }
         }
@@ -371,15 +368,14 @@ namespace Clipboard_Remover
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
             set
             {
-                EventHandler tempAssign = TextBox3_TextChanged;
                 if (_TextBox3 != null)
                 {
-                    _TextBox3.TextChanged -= tempAssign;
+                    _TextBox3.TextChanged -= TextBox3_TextChanged;
                 }
                 _TextBox3 = value;
                 if (_TextBox3 != null)
                 {
-                    _TextBox3.TextChanged += tempAssign;
+                    _TextBox3.TextChanged += TextBox3_TextChanged;
                 }
             }
         }
@@ -410,15 +406,14 @@ namespace Clipboard_Remover
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
             set
             {
-                EventHandler tempAssign = RadioButton2_CheckedChanged;
                 if (_RadioButton2 != null)
                 {
-                    _RadioButton2.CheckedChanged -= tempAssign;
+                    _RadioButton2.CheckedChanged -= RadioButton2_CheckedChanged;
                 }
                 _RadioButton2 = value;
                 if (_RadioButton2 != null)
                 {
-                    _RadioButton2.CheckedChanged += tempAssign;
+                    _RadioButton2.CheckedChanged += RadioButton2_CheckedChanged;
                 }
             }
         }
@@ -431,15 +426,14 @@ namespace Clipboard_Remover
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
             set
             {
-                EventHandler tempAssign = RadioButton1_CheckedChanged;
                 if (_RadioButton1 != null)
                 {
-                    _RadioButton1.CheckedChanged -= tempAssign;
+                    _RadioButton1.CheckedChanged -= RadioButton1_CheckedChanged;
                 }
                 _RadioButton1 = value;
                 if (_RadioButton1 != null)
                 {
-                    _RadioButton1.CheckedChanged += tempAssign;
+                    _RadioButton1.CheckedChanged += RadioButton1_CheckedChanged;
                 }
             }
         }
@@ -452,15 +446,14 @@ namespace Clipboard_Remover
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
             set
             {
-                EventHandler tempAssign = Timer1_Tick;
                 if (_Timer1 != null)
                 {
-                    _Timer1.Tick -= tempAssign;
+                    _Timer1.Tick -= Timer1_Tick;
                 }
                 _Timer1 = value;
                 if (_Timer1 != null)
                 {
-                    _Timer1.Tick += tempAssign;
+                    _Timer1.Tick += Timer1_Tick;
                 }
             }
         }
@@ -473,15 +466,14 @@ namespace Clipboard_Remover
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
             set
             {
-                EventHandler tempAssign = Button2_Click;
                 if (_Button2 != null)
                 {
-                    _Button2.Click -= tempAssign;
+                    _Button2.Click -= Button2_Click;
                 }
                 _Button2 = value;
                 if (_Button2 != null)
                 {
-                    _Button2.Click += tempAssign;
+                    _Button2.Click += Button2_Click;
                 }
             }
         }
@@ -595,7 +587,7 @@ namespace Clipboard_Remover
         {
             // "Activar" is also taken as the off state, so a caption of either text switches the
             // timer on.
-            if (Button2.Text == "Activate" | Button2.Text == "Activar")
+            if (Button2.Text == "Activate" || Button2.Text == "Activar")
             {
                 Button2.Text = "Deactivate";
                 Timer1.Enabled = true;
@@ -628,7 +620,7 @@ namespace Clipboard_Remover
 
                 // Resizing happens only when both height and width are given; with just one filled
                 // in, the image is saved at its copied size.
-                if (newHeight > -1 & newWidth > -1)
+                if (newHeight > -1 && newWidth > -1)
                 {
                     using (Bitmap copied = bt)
                         bt = Engine.GetImageResized(newWidth, newHeight, copied);
@@ -643,18 +635,18 @@ namespace Clipboard_Remover
                     int number = My.MyProject.Computer.FileSystem.GetFiles(Label2.Text).Count;
                     string fileName;
                     do
-                        fileName = Label2.Text + System.IO.Path.DirectorySeparatorChar + TextBox1.Text + "_" + Conversions.ToString(number++) + ".jpg";
+                        fileName = Label2.Text + System.IO.Path.DirectorySeparatorChar + TextBox1.Text + "_" + number++ + ".jpg";
                     while (System.IO.File.Exists(fileName));
                     Engine.ConvertImage(bt, fileName);
                 }
                 else if (RadioButton2.Checked)
                 {
                     int number = My.MyProject.Computer.FileSystem.GetFiles(Label2.Text).Count;
-                    string fileName2;
+                    string fileName;
                     do
-                        fileName2 = Label2.Text + System.IO.Path.DirectorySeparatorChar + TextBox1.Text + "_" + Conversions.ToString(number++) + ".bmp";
-                    while (System.IO.File.Exists(fileName2));
-                    bt.Save(fileName2, ImageFormat.Bmp);
+                        fileName = Label2.Text + System.IO.Path.DirectorySeparatorChar + TextBox1.Text + "_" + number++ + ".bmp";
+                    while (System.IO.File.Exists(fileName));
+                    bt.Save(fileName, ImageFormat.Bmp);
                 }
 
                 bt.Dispose();
