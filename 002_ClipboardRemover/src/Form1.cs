@@ -628,25 +628,11 @@ namespace Clipboard_Remover
 
                 if (RadioButton1.Checked)
                 {
-                    // The number starts at the count of files already in the folder, so with 3
-                    // files present the next name is "<name>_3.jpg". Any other file in the folder
-                    // raises the count, and where a deleted file left that name taken, the number
-                    // goes up until the name is free, so no saved picture is overwritten.
-                    int number = My.MyProject.Computer.FileSystem.GetFiles(Label2.Text).Count;
-                    string fileName;
-                    do
-                        fileName = Label2.Text + System.IO.Path.DirectorySeparatorChar + TextBox1.Text + "_" + number++ + ".jpg";
-                    while (System.IO.File.Exists(fileName));
-                    Engine.ConvertImage(bt, fileName);
+                    Engine.ConvertImage(bt, FreeFileName(".jpg"));
                 }
                 else if (RadioButton2.Checked)
                 {
-                    int number = My.MyProject.Computer.FileSystem.GetFiles(Label2.Text).Count;
-                    string fileName;
-                    do
-                        fileName = Label2.Text + System.IO.Path.DirectorySeparatorChar + TextBox1.Text + "_" + number++ + ".bmp";
-                    while (System.IO.File.Exists(fileName));
-                    bt.Save(fileName, ImageFormat.Bmp);
+                    bt.Save(FreeFileName(".bmp"), ImageFormat.Bmp);
                 }
 
                 bt.Dispose();
@@ -654,6 +640,22 @@ namespace Clipboard_Remover
                 // save the same clipboard image again under a new number.
                 Clipo.Clipboard.Clear();
             }
+        }
+
+        /// <summary>
+        /// The number starts at the count of files already in the folder, so with 3 files present
+        /// the next name is "&lt;name&gt;_3.jpg". Any other file in the folder raises the count, and
+        /// where a deleted file left that name taken, the number goes up until the name is free, so
+        /// no saved picture is overwritten.
+        /// </summary>
+        private string FreeFileName(string extension)
+        {
+            int number = My.MyProject.Computer.FileSystem.GetFiles(Label2.Text).Count;
+            string fileName;
+            do
+                fileName = Label2.Text + System.IO.Path.DirectorySeparatorChar + TextBox1.Text + "_" + number++ + extension;
+            while (System.IO.File.Exists(fileName));
+            return fileName;
         }
     }
 }
